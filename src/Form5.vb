@@ -293,6 +293,7 @@ Friend Class Form5
     ''' step 5.
     ''' </summary>
     Private Sub subShowStatus(ByVal strStep As Byte)
+        Command5.Visible = False
         Select Case strStep
             Case 1
                 _Label2_0.Visible = False
