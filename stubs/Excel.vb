@@ -33,8 +33,8 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbooks
+        Inherits Items(Of Workbook)
         Private ReadOnly app As Application
-        Friend ReadOnly List As New List(Of Workbook)
 
         Friend Sub New(app As Application)
             Me.app = app
@@ -47,23 +47,11 @@ Namespace Microsoft.Office.Interop.Excel
             book.Activate()
             Return book
         End Function
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(index As Integer) As Workbook
-            Get
-                Return List(index - 1)
-            End Get
-        End Property
     End Class
 
     Public Class Workbook
         Private ReadOnly app As Application
-        Public ReadOnly Property Sheets As New Sheets
+        Public ReadOnly Property Sheets As New Items(Of Worksheet)
         Public Property ActiveSheet As Worksheet
 
         Friend Sub New(app As Application, filename As String)
@@ -93,8 +81,9 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
     End Class
 
-    Public Class Sheets
-        Friend ReadOnly List As New List(Of Worksheet)
+    ''' <summary>A collection counted from 1, as Excel's are: Workbooks and a workbook's Sheets.</summary>
+    Public Class Items(Of T)
+        Friend ReadOnly List As New List(Of T)
 
         Public ReadOnly Property Count As Integer
             Get
@@ -102,7 +91,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(index As Integer) As Worksheet
+        Default Public ReadOnly Property Item(index As Integer) As T
             Get
                 Return List(index - 1)
             End Get
@@ -124,10 +113,9 @@ Namespace Microsoft.Office.Interop.Excel
             book.ActiveSheet = Me
         End Sub
 
-        ' An address such as "B1:B255" or "C7".
+        ' An address such as "B1:B255".
         Public Function Range(address As String) As Range
-            Dim m = Regex.Match(address.ToUpperInvariant(), "^([A-Z]+)(\d+)(?::([A-Z]+)(\d+))?$")
-            If Not m.Groups(3).Success Then Return Cells(m.Groups(2).Value, ColumnNumber(m.Groups(1).Value))
+            Dim m = Regex.Match(address.ToUpperInvariant(), "^([A-Z]+)(\d+):([A-Z]+)(\d+)$")
             Return New Range(Me, m.Groups(2).Value, ColumnNumber(m.Groups(1).Value), m.Groups(4).Value, ColumnNumber(m.Groups(3).Value))
         End Function
 
