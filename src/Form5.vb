@@ -224,6 +224,15 @@ Friend Class Form5
                         End If
 					End If
 					
+					' An Excel or field call that failed for this student leaves the field blank and is
+					' counted, so no score of another student stays in it.
+					If Err.Number <> 0 Then
+						counter = counter + 1
+						LogFile.WriteLine("請注意！小幫手無法輸入學號 " & stdid(logcounter) & " 的成績!")
+						.elements(i).Value = ""
+						Err.Clear()
+					End If
+					
 					logcounter = logcounter + 1
 				End If
 				
@@ -359,6 +368,8 @@ Friend Class Form5
                                                 ByVal e As System.EventArgs) Handles Combo2.SelectionChangeCommitted
         'used for student number column
         If Combo2.SelectedIndex < 1 Then
+            ' Going back to the placeholder hides the button until a column is picked again.
+            Command5.Visible = False
             Exit Sub
         Else
             idcolumn = Combo2.Text

@@ -67,9 +67,10 @@ Public Class ProgramTests
                       pickAndNote(helper.Combo3, "C")
                       pickAndNote(helper.Combo3, "請指定「成績」所在欄位")
                       pickAndNote(helper.Combo3, "C")
+                      pickAndNote(helper.Combo2, "請指定「學號」所在欄位")
                       pickAndNote(helper.Combo1, "一年一班")
                       helper.Command1.PerformClick()
                   End Sub)
-        Assert.Equal({"步驟 3/5", "步驟 4/5", "步驟 4/5", "步驟 5/5+", "步驟 5/5", "步驟 5/5+", "步驟 3/5"}, steps)
+        Assert.Equal({"步驟 3/5", "步驟 4/5", "步驟 4/5", "步驟 5/5+", "步驟 5/5", "步驟 5/5+", "步驟 5/5", "步驟 3/5"}, steps)
     End Sub
 End Class
