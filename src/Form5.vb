@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
 Imports Excel = Microsoft.Office.Interop.Excel
 Friend Class Form5
 	Inherits System.Windows.Forms.Form
@@ -143,7 +142,7 @@ Friend Class Form5
 			' after the whole first pass.
 			If Err.Number <> 0 Then
 				LogFile.Close()
-				Call MsgBox("小幫手無法輸入成績!!" & vbCrLf & "無法找到相關欄位，請檢查是否在正確的成績輸入視窗!", 16, "錯誤")
+				Call MsgBox("小幫手無法輸入成績!!" & vbCrLf & "無法找到相關欄位，請檢查是否在正確的成績輸入視窗!", MsgBoxStyle.Critical, "錯誤")
 				Call Command1.PerformClick()
 				Exit Sub
 			End If
@@ -214,7 +213,7 @@ Friend Class Form5
                                 ' A near-fail mark is below 60 and at least reportthreshold. It
                                 ' only goes into the reminder list.
                                 If autoreport = 1 And (result < 60 And result >= reportthreshold) Then
-                                    envstr = envstr & "請注意! 學號 " & stdid(logcounter) & " 的成績剛好在及格邊緣! (" & CInt(result) & "分)" & vbCrLf
+                                    envstr = envstr & "請注意! 學號 " & stdid(logcounter) & " 的成績剛好在及格邊緣! (" & result & "分)" & vbCrLf
                                 End If
                             End If
                         Else
@@ -252,7 +251,7 @@ Friend Class Form5
         LogFile.Close()
 		
 		If counter > 0 Then
-			Call MsgBox("您指定的分數已經輸入到「教師資訊系統」中，部份成績無法輸入!!", 48, "小幫手")
+			Call MsgBox("您指定的分數已經輸入到「教師資訊系統」中，部份成績無法輸入!!", MsgBoxStyle.Exclamation, "小幫手")
             Call Process.Start(tmpDir & "\toExcelLog.txt")
 		Else
 			If autoclose = 1 Then
@@ -261,16 +260,16 @@ Friend Class Form5
 				Call wd.ActiveWorkbook.Close(SaveChanges:=False)
 				Call wd.Quit()
 			End If
-			Call MsgBox("您指定的分數已經成功輸入到「教師資訊系統」中!", 64, "小幫手")
+			Call MsgBox("您指定的分數已經成功輸入到「教師資訊系統」中!", MsgBoxStyle.Information, "小幫手")
             If envstr.Length > 0 Then
                 Call Process.Start(tmpDir & "\toExcelLog.txt")
             End If
 		End If
 		
 		If tmpBool = 1 Then
-			Call MsgBox("再次提醒您，還要按下「暫時儲存成績」才會真正把成績存到「教師資訊系統」中哦！", 64, "小幫手")
+			Call MsgBox("再次提醒您，還要按下「暫時儲存成績」才會真正把成績存到「教師資訊系統」中哦！", MsgBoxStyle.Information, "小幫手")
 		Else
-			Call MsgBox("再次提醒您，還要按下「送出期中評量」才會真正把成績存到「教師資訊系統」中哦！", 64, "小幫手")
+			Call MsgBox("再次提醒您，還要按下「送出期中評量」才會真正把成績存到「教師資訊系統」中哦！", MsgBoxStyle.Information, "小幫手")
 		End If
 		
 		Call Command1.PerformClick()
