@@ -5,13 +5,13 @@ Friend Class Form5
 	Inherits System.Windows.Forms.Form
 	
 	
-	Dim c As Object
-	Dim wd As Excel.Application
-	Dim doc As Object
+	Dim idCell As Object
+	Dim excelApp As Excel.Application
+	Dim sheet As Object
 	Dim pgno As Byte
     Dim idcolumn As String
     Dim scorecolumn As Byte
-	Dim tmps As String
+	Dim scoreText As String
 	Dim i As Short
 	Dim tmpDir As String
 	
@@ -50,9 +50,9 @@ Friend Class Form5
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
 		
 		' Only the references are dropped here, and Excel keeps running.
-		c = Nothing
-		doc = Nothing
-		wd = Nothing
+		idCell = Nothing
+		sheet = Nothing
+		excelApp = Nothing
 		
 		Me.Close()
 		
@@ -75,28 +75,28 @@ Friend Class Form5
         filepath = Mid(OpenFileDialog1.FileName, 1, InStrRev(OpenFileDialog1.FileName, "\"))
 		
         ' A new Excel instance is created on every file choice.
-        wd = Nothing
-        If wd Is Nothing Then
-            wd = CreateObject("Excel.Application")
+        excelApp = Nothing
+        If excelApp Is Nothing Then
+            excelApp = CreateObject("Excel.Application")
         End If
 		
-        wd.Visible = True
+        excelApp.Visible = True
 
         If readonly_Renamed = 1 Then
-            wd.Workbooks.Open(OpenFileDialog1.FileName, ReadOnly:=True)
+            excelApp.Workbooks.Open(OpenFileDialog1.FileName, ReadOnly:=True)
         Else
-            wd.Workbooks.Open(OpenFileDialog1.FileName)
+            excelApp.Workbooks.Open(OpenFileDialog1.FileName)
         End If
 		 
         ' The workbook just opened is the only one in this new instance.
-        wd.Workbooks(1).Activate()
-        doc = wd.ActiveSheet
+        excelApp.Workbooks(1).Activate()
+        sheet = excelApp.ActiveSheet
         Combo1.Items.Clear()
 
         ' The placeholder has index 0 and key 0. The selection handler ignores index 0.
         Combo1.Items.Add(New ComboboxItem("請選擇合適的班級(頁面)", 0))
-        For i = 1 To wd.ActiveWorkbook.Sheets.Count
-            Combo1.Items.Add(New ComboboxItem(wd.ActiveWorkbook.Sheets(i).Name, i))
+        For i = 1 To excelApp.ActiveWorkbook.Sheets.Count
+            Combo1.Items.Add(New ComboboxItem(excelApp.ActiveWorkbook.Sheets(i).Name, i))
         Next
         subShowStatus(2)
         Me.Activate()
@@ -168,9 +168,9 @@ Friend Class Form5
 					
 					' Only rows 1 to 255 of the student-number column are searched, so ids below
 					' row 255 are reported as not found.
-					c = wd.ActiveWorkbook.ActiveSheet.Range(idcolumn & "1:" & idcolumn & "255").Find(stdid(logcounter))
+					idCell = excelApp.ActiveWorkbook.ActiveSheet.Range(idcolumn & "1:" & idcolumn & "255").Find(stdid(logcounter))
 					
-					If c Is Nothing Then
+					If idCell Is Nothing Then
 						counter = counter + 1
 						LogFile.WriteLine("請注意！小幫手在成績冊中找不到學號 " & stdid(logcounter) & " !")
 						' The field is blanked so that an earlier value is not left in it for this
@@ -180,33 +180,33 @@ Friend Class Form5
 						' The address comes back as "$B12" when the row is not absolute, so text
 						' from position 3 on is the row number. This works only for one-letter
 						' columns, which is all Combo2 offers.
-						If Trim(wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text) = "" Then
+						If Trim(excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text) = "" Then
 							counter = counter + 1
 							LogFile.WriteLine("請注意！成績冊中學號 " & stdid(logcounter) & " 的分數欄內沒有任何資料!")
                             .elements(i).Value = ""
-                        ElseIf IsNumeric(wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text) Then
+                        ElseIf IsNumeric(excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text) Then
                             ' IsNumeric has already passed, so the cell text is compared as a
                             ' number.
-                            If wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text < 0 Then
+                            If excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text < 0 Then
                                 counter = counter + 1
                                 LogFile.WriteLine("請注意！成績冊中學號 " & stdid(logcounter) & " 的分數欄內為負分!")
                                 .elements(i).Value = ""
-                            ElseIf wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text > 100 Then
+                            ElseIf excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text > 100 Then
                                 counter = counter + 1
                                 LogFile.WriteLine("請注意！成積冊中學號 " & stdid(logcounter) & " 的分數欄內資料超過100分!")
                                 .elements(i).Value = ""
                             Else
-                                tmps = wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text
-                                If tmps.Contains(".") = False Then
-                                    result = Val(tmps)
+                                scoreText = excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text
+                                If scoreText.Contains(".") = False Then
+                                    result = Val(scoreText)
                                 Else
-                                    If Mid(tmps, InStr(tmps, ".") + 1, 1) = "5" Then
+                                    If Mid(scoreText, InStr(scoreText, ".") + 1, 1) = "5" Then
                                         ' Math.Round rounds a half to even (72.5 gives 72), so
                                         ' 0.01 is added when the first decimal is 5. 72.5 becomes
                                         ' 72.51 and rounds to 73.
-                                        result = Math.Round(Val(wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text) + 0.01)
+                                        result = Math.Round(Val(excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text) + 0.01)
                                     Else
-                                        result = Math.Round(Val(wd.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(c.Address(RowAbsolute:=False), 3)), scorecolumn).text))
+                                        result = Math.Round(Val(excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text))
                                     End If
                                 End If
                                 .elements(i).Value = result
@@ -257,8 +257,8 @@ Friend Class Form5
 			If autoclose = 1 Then
 				' The workbook is closed without saving only when every score went in. After a
 				' failure it stays open so the user can check it.
-				Call wd.ActiveWorkbook.Close(SaveChanges:=False)
-				Call wd.Quit()
+				Call excelApp.ActiveWorkbook.Close(SaveChanges:=False)
+				Call excelApp.Quit()
 			End If
 			Call MsgBox("您指定的分數已經成功輸入到「教師資訊系統」中!", MsgBoxStyle.Information, "小幫手")
             If envstr.Length > 0 Then
@@ -358,7 +358,7 @@ Friend Class Form5
         Else
             ' Key holds the 1-based sheet index set when the list was filled.
             pgno = Combo1.SelectedItem.key
-            wd.ActiveWorkbook.Sheets(pgno).Activate()
+            excelApp.ActiveWorkbook.Sheets(pgno).Activate()
             subShowStatus(3)
         End If
 	End Sub
