@@ -105,11 +105,11 @@ Friend Class Form5
 	
 	Private Sub Command5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command5.Click
 		
-		Dim measurement, stdid() As String
+		Dim fieldName, stdid() As String
 		Dim result As Short
-		Dim counter, logcounter As Byte
+		Dim failures, idIndex As Byte
 		Dim LogFile As System.IO.StreamWriter
-		Dim envstr As String
+		Dim reminders As String
 		
 		' Ids are kept from index 1 up, and index 0 is never filled.
 		ReDim stdid(255)
@@ -124,17 +124,17 @@ Friend Class Form5
 		' 1 means each score field is named "S" plus the student number. It becomes 0 when a field
 		' named "STD" exists, and then every score field is matched by "STD". It also picks the
 		' closing reminder.
-		Dim tmpBool As Byte = 1
-		logcounter = 1
+		Dim fieldsNamedById As Byte = 1
+		idIndex = 1
 		With main_Renamed.WebBrowser1.Document.DomDocument.frames("FCONTENT").Document.Forms("wlist")
 			For i = 0 To (.elements.length - 1)
 				If (.elements(i).Name = "mStd_id") Then
-					stdid(logcounter) = .elements(i).Value
-					StatusBar1.Text = "驗證學號 " & stdid(logcounter) & " 欄位..."
-					logcounter = logcounter + 1
+					stdid(idIndex) = .elements(i).Value
+					StatusBar1.Text = "驗證學號 " & stdid(idIndex) & " 欄位..."
+					idIndex = idIndex + 1
 				End If
 				If (.elements(i).Name = "STD") Then
-					tmpBool = 0
+					fieldsNamedById = 0
 				End If
 			Next
 			
@@ -147,32 +147,32 @@ Friend Class Form5
 				Exit Sub
 			End If
 			
-			counter = 0 'counter = # of failures ## important !! ##
-			envstr = ""
-			' The second pass starts again at the first id. logcounter moves on only when a score
+			failures = 0
+			reminders = ""
+			' The second pass starts again at the first id. idIndex moves on only when a score
 			' field matches, so score fields must come in the same order as the mStd_id fields.
-			logcounter = 1
+			idIndex = 1
 			For i = 0 To (.elements.length - 1)
 				
-				If Len(stdid(logcounter)) > 0 Then
-					StatusBar1.Text = "輸入 " & stdid(logcounter) & " 的成績..."
+				If Len(stdid(idIndex)) > 0 Then
+					StatusBar1.Text = "輸入 " & stdid(idIndex) & " 的成績..."
 				End If
 				
-				If tmpBool = 0 Then
-					measurement = "STD"
+				If fieldsNamedById = 0 Then
+					fieldName = "STD"
 				Else
-					measurement = "S" & stdid(logcounter)
+					fieldName = "S" & stdid(idIndex)
 				End If
 				
-				If (.elements(i).Name = measurement) Then
+				If (.elements(i).Name = fieldName) Then
 					
 					' Only rows 1 to 255 of the student-number column are searched, so ids below
 					' row 255 are reported as not found.
-					idCell = excelApp.ActiveWorkbook.ActiveSheet.Range(idcolumn & "1:" & idcolumn & "255").Find(stdid(logcounter))
+					idCell = excelApp.ActiveWorkbook.ActiveSheet.Range(idcolumn & "1:" & idcolumn & "255").Find(stdid(idIndex))
 					
 					If idCell Is Nothing Then
-						counter = counter + 1
-						LogFile.WriteLine("請注意！小幫手在成績冊中找不到學號 " & stdid(logcounter) & " !")
+						failures = failures + 1
+						LogFile.WriteLine("請注意！小幫手在成績冊中找不到學號 " & stdid(idIndex) & " !")
 						' The field is blanked so that an earlier value is not left in it for this
 						' student.
 						.elements(i).Value = ""
@@ -181,19 +181,19 @@ Friend Class Form5
 						' from position 3 on is the row number. This works only for one-letter
 						' columns, which is all Combo2 offers.
 						If Trim(excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text) = "" Then
-							counter = counter + 1
-							LogFile.WriteLine("請注意！成績冊中學號 " & stdid(logcounter) & " 的分數欄內沒有任何資料!")
+							failures = failures + 1
+							LogFile.WriteLine("請注意！成績冊中學號 " & stdid(idIndex) & " 的分數欄內沒有任何資料!")
                             .elements(i).Value = ""
                         ElseIf IsNumeric(excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text) Then
                             ' IsNumeric has already passed, so the cell text is compared as a
                             ' number.
                             If excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text < 0 Then
-                                counter = counter + 1
-                                LogFile.WriteLine("請注意！成績冊中學號 " & stdid(logcounter) & " 的分數欄內為負分!")
+                                failures = failures + 1
+                                LogFile.WriteLine("請注意！成績冊中學號 " & stdid(idIndex) & " 的分數欄內為負分!")
                                 .elements(i).Value = ""
                             ElseIf excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text > 100 Then
-                                counter = counter + 1
-                                LogFile.WriteLine("請注意！成積冊中學號 " & stdid(logcounter) & " 的分數欄內資料超過100分!")
+                                failures = failures + 1
+                                LogFile.WriteLine("請注意！成積冊中學號 " & stdid(idIndex) & " 的分數欄內資料超過100分!")
                                 .elements(i).Value = ""
                             Else
                                 scoreText = excelApp.ActiveWorkbook.ActiveSheet.Cells(Val(Mid(idCell.Address(RowAbsolute:=False), 3)), scorecolumn).text
@@ -213,12 +213,12 @@ Friend Class Form5
                                 ' A near-fail mark is below 60 and at least reportthreshold. It
                                 ' only goes into the reminder list.
                                 If autoreport = 1 And (result < 60 And result >= reportthreshold) Then
-                                    envstr = envstr & "請注意! 學號 " & stdid(logcounter) & " 的成績剛好在及格邊緣! (" & result & "分)" & vbCrLf
+                                    reminders = reminders & "請注意! 學號 " & stdid(idIndex) & " 的成績剛好在及格邊緣! (" & result & "分)" & vbCrLf
                                 End If
                             End If
                         Else
-                            counter = counter + 1
-                            LogFile.WriteLine("請注意！成績冊中學號 " & stdid(logcounter) & " 的分數欄內不是數值資料!")
+                            failures = failures + 1
+                            LogFile.WriteLine("請注意！成績冊中學號 " & stdid(idIndex) & " 的分數欄內不是數值資料!")
                             .elements(i).Value = ""
                         End If
 					End If
@@ -226,13 +226,13 @@ Friend Class Form5
 					' An Excel or field call that failed for this student leaves the field blank and is
 					' counted, so no score of another student stays in it.
 					If Err.Number <> 0 Then
-						counter = counter + 1
-						LogFile.WriteLine("請注意！小幫手無法輸入學號 " & stdid(logcounter) & " 的成績!")
+						failures = failures + 1
+						LogFile.WriteLine("請注意！小幫手無法輸入學號 " & stdid(idIndex) & " 的成績!")
 						.elements(i).Value = ""
 						Err.Clear()
 					End If
 					
-					logcounter = logcounter + 1
+					idIndex = idIndex + 1
 				End If
 				
 			Next 
@@ -241,16 +241,16 @@ Friend Class Form5
 		StatusBar1.Text = "醒目標示程序處理中...請稍待..."
 		If automark = 1 Then main_Renamed.markColor()
 		
-        If envstr.Length > 0 Then
+        If reminders.Length > 0 Then
             ' Blank lines split the reminder list from the failure lines, and they are only
             ' written when failures were logged.
-            If counter > 0 Then LogFile.WriteLine(vbCrLf & vbCrLf & vbCrLf)
+            If failures > 0 Then LogFile.WriteLine(vbCrLf & vbCrLf & vbCrLf)
             LogFile.WriteLine("==== 小幫手: 提醒您注意以下成績 ====")
-            LogFile.WriteLine(envstr)
+            LogFile.WriteLine(reminders)
         End If
         LogFile.Close()
 		
-		If counter > 0 Then
+		If failures > 0 Then
 			Call MsgBox("您指定的分數已經輸入到「教師資訊系統」中，部份成績無法輸入!!", MsgBoxStyle.Exclamation, "小幫手")
             Call Process.Start(tmpDir & "\toExcelLog.txt")
 		Else
@@ -261,12 +261,12 @@ Friend Class Form5
 				Call excelApp.Quit()
 			End If
 			Call MsgBox("您指定的分數已經成功輸入到「教師資訊系統」中!", MsgBoxStyle.Information, "小幫手")
-            If envstr.Length > 0 Then
+            If reminders.Length > 0 Then
                 Call Process.Start(tmpDir & "\toExcelLog.txt")
             End If
 		End If
 		
-		If tmpBool = 1 Then
+		If fieldsNamedById = 1 Then
 			Call MsgBox("再次提醒您，還要按下「暫時儲存成績」才會真正把成績存到「教師資訊系統」中哦！", MsgBoxStyle.Information, "小幫手")
 		Else
 			Call MsgBox("再次提醒您，還要按下「送出期中評量」才會真正把成績存到「教師資訊系統」中哦！", MsgBoxStyle.Information, "小幫手")
@@ -300,9 +300,9 @@ Friend Class Form5
     ''' Each step shows one more combo and resets it to its placeholder. Command5 is only shown at
     ''' step 5.
     ''' </summary>
-    Private Sub subShowStatus(ByVal strStep As Byte)
+    Private Sub subShowStatus(ByVal stepNumber As Byte)
         Command5.Visible = False
-        Select Case strStep
+        Select Case stepNumber
             Case 1
                 _Label2_0.Visible = False
                 _Label2_1.Visible = False
